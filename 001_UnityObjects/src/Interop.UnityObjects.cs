@@ -259,12 +259,13 @@ namespace UnityObjects {
         public virtual extern object ValueOf([System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string text);
         
         /// <summary>
-        /// Min is declared void, so any value the COM method computes is dropped at this boundary.
-        /// Max, declared just below, returns its value as an object.
+        /// Min returns the smaller of the two integers as a VARIANT marshalled as object, the same
+        /// way Max, declared just below, returns the larger.
         /// </summary>
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(2)]
-        public virtual extern void Min([System.Runtime.InteropServices.In()] int a, [System.Runtime.InteropServices.In()] int b);
+        [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)]
+        public virtual extern object Min([System.Runtime.InteropServices.In()] int a, [System.Runtime.InteropServices.In()] int b);
         
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(3)]
@@ -277,13 +278,13 @@ namespace UnityObjects {
         public virtual extern object MinFloat([System.Runtime.InteropServices.In()] double a, [System.Runtime.InteropServices.In()] double b);
         
         /// <summary>
-        /// MaxFloat is declared void, the same as Min, while MinFloat returns an object. These
-        /// signatures have to match the type library exactly, so the return types must not be made
-        /// uniform here.
+        /// MaxFloat returns the larger of the two doubles as a VARIANT marshalled as object, like
+        /// MinFloat above; callers unbox or convert the result as with ValueOf.
         /// </summary>
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(5)]
-        public virtual extern void MaxFloat([System.Runtime.InteropServices.In()] double a, [System.Runtime.InteropServices.In()] double b);
+        [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)]
+        public virtual extern object MaxFloat([System.Runtime.InteropServices.In()] double a, [System.Runtime.InteropServices.In()] double b);
         
         /// <summary>
         /// Round takes its argument as a VARIANT passed by reference and marked both In and Out, so
