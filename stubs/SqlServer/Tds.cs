@@ -2,7 +2,6 @@
 // DONE, ERROR, ENVCHANGE, LOGINACK) and the RPC request it reads (sp_executesql with
 // typed parameters). SQLite, behind Database.cs, does the real work.
 using System.Globalization;
-using System.Numerics;
 using System.Text;
 
 sealed class TdsWriter
@@ -64,33 +63,16 @@ sealed class TdsWriter
     public void Result(string[] names, string[] declared, List<object[]> rows)
     {
         int n = names.Length;
-        var kind = new char[n]; // 'i' bigint, 'f' float, 's' nvarchar(4000), 'm' nvarchar(max)
+        var kind = new char[n]; // 'i' bigint, 'f' float, 's' nvarchar(4000)
         for (int c = 0; c < n; c++)
         {
-            bool text = false, real = false, integer = false;
-            int longest = 0;
-            foreach (var row in rows)
-            {
-                if (row[c] is byte[] blob) row[c] = Convert.ToHexString(blob);
-                switch (row[c])
-                {
-                    case string s: text = true; longest = Math.Max(longest, s.Length); break;
-                    case double: real = true; break;
-                    case long: integer = true; break;
-                }
-            }
+            bool text = rows.Any(r => r[c] is string), real = rows.Any(r => r[c] is double), integer = rows.Any(r => r[c] is long);
             string d = declared[c].ToUpperInvariant();
             kind[c] = text ? 's' : real ? 'f' : integer ? 'i'
                 : d.Contains("INT") ? 'i' : d.Contains("REAL") || d.Contains("FLOA") || d.Contains("DOUB") ? 'f' : 's';
-            if (kind[c] == 's')
-            {
-                foreach (var row in rows)
-                    if (row[c] is long or double) row[c] = Convert.ToString(row[c], CultureInfo.InvariantCulture);
-                foreach (var row in rows) if (row[c] is string s) longest = Math.Max(longest, s.Length);
-                if (longest > 4000) kind[c] = 'm';
-            }
-            else if (kind[c] == 'f')
-                foreach (var row in rows) if (row[c] is long l) row[c] = (double)l;
+            foreach (var row in rows)
+                if (kind[c] == 's' && row[c] is long or double) row[c] = Convert.ToString(row[c], CultureInfo.InvariantCulture);
+                else if (kind[c] == 'f' && row[c] is long l) row[c] = (double)l;
         }
 
         U8(0x81); U16(n);
@@ -101,7 +83,7 @@ sealed class TdsWriter
             {
                 case 'i': U8(0x26); U8(8); break;
                 case 'f': U8(0x6D); U8(8); break;
-                default: U8(0xE7); U16(kind[c] == 'm' ? 0xFFFF : 8000); Bytes(Collation); break;
+                default: U8(0xE7); U16(8000); Bytes(Collation); break;
             }
             BVarchar(names[c]);
         }
@@ -115,13 +97,7 @@ sealed class TdsWriter
                 {
                     case 'i': if (v is long l) { U8(8); I64(l); } else U8(0); break;
                     case 'f': if (v is double f) { U8(8); I64(BitConverter.DoubleToInt64Bits(f)); } else U8(0); break;
-                    case 's': if (v is string s) { U16(s.Length * 2); Bytes(Encoding.Unicode.GetBytes(s)); } else U16(0xFFFF); break;
-                    default: // nvarchar(max) as one PLP chunk
-                        if (v is not string t) { I64(-1); break; }
-                        I64(t.Length * 2);
-                        if (t.Length > 0) { I32(t.Length * 2); Bytes(Encoding.Unicode.GetBytes(t)); }
-                        I32(0);
-                        break;
+                    default: if (v is string s) { U16(s.Length * 2); Bytes(Encoding.Unicode.GetBytes(s)); } else U16(0xFFFF); break;
                 }
             }
         }
@@ -162,68 +138,29 @@ static class Rpc
     static object Value(byte[] d, ref int p)
     {
         int type = d[p++];
-        switch (type)
+        if (type is 0x26 or 0x68 or 0x6D) // intN, bitN, floatN: max length, length, value
         {
-            case 0x26: case 0x68: case 0x6D: case 0x6F: // intN, bitN, floatN, datetimeN
+            p++;
+            int n = d[p++], at = p;
+            p += n;
+            if (n == 0) return null;
+            if (type == 0x6D) return n == 4 ? BitConverter.ToSingle(d, at) : BitConverter.ToDouble(d, at);
+            return n switch
             {
-                p++; // max length
-                int n = d[p++];
-                int at = p;
-                p += n;
-                if (n == 0) return null;
-                if (type == 0x6D) return n == 4 ? BitConverter.ToSingle(d, at) : BitConverter.ToDouble(d, at);
-                if (type == 0x6F && n == 8) // days since 1900-01-01, then 1/300 s since midnight
-                    return new DateTime(1900, 1, 1).AddDays(BitConverter.ToInt32(d, at))
-                        .AddMilliseconds(BitConverter.ToUInt32(d, at + 4) * 10 / 3.0)
-                        .ToString("yyyy-MM-dd HH:mm:ss.fff", CultureInfo.InvariantCulture);
-                if (type == 0x6F) break;
-                return n switch
-                {
-                    1 => (long)d[at],
-                    2 => (long)BitConverter.ToInt16(d, at),
-                    4 => (long)BitConverter.ToInt32(d, at),
-                    _ => BitConverter.ToInt64(d, at),
-                };
-            }
-            case 0x6A: case 0x6C: // decimalN, numericN: max length, precision, scale; sign, then magnitude
-            {
-                int scale = d[p + 2];
-                p += 3;
-                int n = d[p++];
-                int at = p;
-                p += n;
-                if (n == 0) return null;
-                var magnitude = new BigInteger(d.AsSpan(at + 1, n - 1), isUnsigned: true);
-                return (d[at] == 1 ? 1 : -1) * (double)magnitude / Math.Pow(10, scale);
-            }
-            case 0xE7: case 0xEF: case 0xA7: case 0xAF: case 0xA5: case 0xAD: // n/var/char, var/binary
-            {
-                int max = BitConverter.ToUInt16(d, p);
-                p += 2;
-                if (type is not (0xA5 or 0xAD)) p += 5; // collation
-                byte[] raw = null;
-                if (max == 0xFFFF) // PLP: total length (all ones = NULL), chunks, zero-length end
-                {
-                    bool isNull = BitConverter.ToUInt64(d, p) == ulong.MaxValue;
-                    p += 8;
-                    if (!isNull)
-                    {
-                        var chunks = new MemoryStream();
-                        for (int n; (n = BitConverter.ToInt32(d, p)) != 0; p += 4 + n) chunks.Write(d, p + 4, n);
-                        p += 4;
-                        raw = chunks.ToArray();
-                    }
-                }
-                else
-                {
-                    int n = BitConverter.ToUInt16(d, p);
-                    p += 2;
-                    if (n != 0xFFFF) { raw = d[p..(p + n)]; p += n; }
-                }
-                if (raw == null) return null;
-                return type is 0xE7 or 0xEF ? Encoding.Unicode.GetString(raw)
-                    : type is 0xA7 or 0xAF ? Encoding.Latin1.GetString(raw) : raw;
-            }
+                1 => (long)d[at],
+                2 => (long)BitConverter.ToInt16(d, at),
+                4 => (long)BitConverter.ToInt32(d, at),
+                _ => BitConverter.ToInt64(d, at),
+            };
+        }
+        if (type == 0xE7) // nvarchar: max length, collation, length (0xFFFF = NULL), UTF-16 text
+        {
+            p += 7;
+            int n = BitConverter.ToUInt16(d, p);
+            p += 2;
+            if (n == 0xFFFF) return null;
+            p += n;
+            return Encoding.Unicode.GetString(d, p - n, n);
         }
         throw new StandInException($"Parameter type 0x{type:X2} is not taken by this stand-in.");
     }
