@@ -12,7 +12,7 @@ for p in stubs/SqlServer/SqlServer.csproj \
   dotnet build "$p" -nologo -v q || exit 1
 done
 
-dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll "$SQLSERVER_STUB_PORT" LOGODB sa stand-in &
+dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll "$SQLSERVER_STUB_PORT" COMPANYDB sa stand-in &
 stub=$!
 trap 'kill $stub 2>/dev/null' EXIT
 for _ in $(seq 100); do

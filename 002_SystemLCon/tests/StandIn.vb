@@ -4,7 +4,7 @@
 Friend Module StandIn
 
     Friend ReadOnly SERVER As String = "127.0.0.1," & Environment.GetEnvironmentVariable("SQLSERVER_STUB_PORT")
-    Friend Const DATABASE As String = "LOGODB"
+    Friend Const DATABASE As String = "COMPANYDB"
     Friend Const USER As String = "sa"
     Friend Const PASSWORD As String = "stand-in"
 
