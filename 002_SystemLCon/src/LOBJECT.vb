@@ -269,10 +269,13 @@ Public Class LOBJECT
                 End Try
             Next
 SIL:
-            KOMUT.CommandText = "SET NO_BROWSETABLE OFF"
-            VERIOKU0 = KOMUT.ExecuteReader
-            VERIOKU0.Read()
-            VERIOKU0.Close()
+            Try
+                KOMUT.CommandText = "SET NO_BROWSETABLE OFF"
+                VERIOKU0 = KOMUT.ExecuteReader
+                VERIOKU0.Read()
+                VERIOKU0.Close()
+            Catch
+            End Try
             FISID = STOKFISREF
             Return CONTR
         End Function
@@ -421,10 +424,13 @@ SIL:
                 End Try
             Next
 SIL:
-            KOMUT.CommandText = "SET NO_BROWSETABLE OFF"
-            VERIOKU0 = KOMUT.ExecuteReader
-            VERIOKU0.Read()
-            VERIOKU0.Close()
+            Try
+                KOMUT.CommandText = "SET NO_BROWSETABLE OFF"
+                VERIOKU0 = KOMUT.ExecuteReader
+                VERIOKU0.Read()
+                VERIOKU0.Close()
+            Catch
+            End Try
             FISID = STOKFISREF
             Return CONTR
         End Function
@@ -577,10 +583,13 @@ SIL:
                 End Try
             Next
 SIL:
-            KOMUT.CommandText = "SET NO_BROWSETABLE OFF"
-            VERIOKU0 = KOMUT.ExecuteReader
-            VERIOKU0.Read()
-            VERIOKU0.Close()
+            Try
+                KOMUT.CommandText = "SET NO_BROWSETABLE OFF"
+                VERIOKU0 = KOMUT.ExecuteReader
+                VERIOKU0.Read()
+                VERIOKU0.Close()
+            Catch
+            End Try
             FISID = STOKFISREF
             Return CONTR
         End Function
@@ -721,10 +730,13 @@ SIL:
                 ERRORTEX = ERRORTEX & vbCrLf & "Stok Fişleri Çıkartma " & vbCrLf & Err.Description
                 CONTR = 1
             End Try
-            KOMUT.CommandText = "SET NO_BROWSETABLE OFF"
-            VERIOKU0 = KOMUT.ExecuteReader
-            VERIOKU0.Read()
-            VERIOKU0.Close()
+            Try
+                KOMUT.CommandText = "SET NO_BROWSETABLE OFF"
+                VERIOKU0 = KOMUT.ExecuteReader
+                VERIOKU0.Read()
+                VERIOKU0.Close()
+            Catch
+            End Try
             Return CONTR
         End Function
 
@@ -902,10 +914,13 @@ SIL:
                 End Try
             Next
 SIL:
-            KOMUT.CommandText = "SET NO_BROWSETABLE OFF"
-            VERIOKU0 = KOMUT.ExecuteReader
-            VERIOKU0.Read()
-            VERIOKU0.Close()
+            Try
+                KOMUT.CommandText = "SET NO_BROWSETABLE OFF"
+                VERIOKU0 = KOMUT.ExecuteReader
+                VERIOKU0.Read()
+                VERIOKU0.Close()
+            Catch
+            End Try
 
             FISID = MUHFISREF
             Return CONTR
@@ -990,10 +1005,13 @@ SIL:
                 ERRORTEX = ERRORTEX & vbCrLf & " Muhasebe Fişi Çıkartma " & vbCrLf & Err.Description
                 CONTR = 1
             End Try
-            KOMUT.CommandText = "SET NO_BROWSETABLE OFF"
-            VERIOKU0 = KOMUT.ExecuteReader
-            VERIOKU0.Read()
-            VERIOKU0.Close()
+            Try
+                KOMUT.CommandText = "SET NO_BROWSETABLE OFF"
+                VERIOKU0 = KOMUT.ExecuteReader
+                VERIOKU0.Read()
+                VERIOKU0.Close()
+            Catch
+            End Try
 
             Return CONTR
         End Function
