@@ -1,8 +1,8 @@
 // Coclass interfaces, as type-library import makes them: each takes the Guid of its default
 // interface, names its class through CoClass (so `new Table()` creates a TableClass) and adds no
-// members. The Guids of IUser, IUserOptions, IUsers, IWareHouse, IWareHouses and IWorkOrdLists come
-// from Interop.UnityObjects.cs; the others are those made for DefaultInterfaces.cs, because the
-// type library's Guids are not in these sources.
+// members. The Guids of IUser, IUserOptions, IUsers, IWareHouse, IWareHouses and IWorkOrdLists
+// come from IUserToIWorkOrdListsAndLinesToPrdItmClsLines.cs; the others are those made for
+// DefaultInterfaces.cs, because the type library's Guids are not in these sources.
 namespace UnityObjects {
     using System.Runtime.InteropServices;
 
