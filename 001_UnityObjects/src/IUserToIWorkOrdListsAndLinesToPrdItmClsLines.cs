@@ -5,7 +5,7 @@ namespace UnityObjects {
     /// </summary>
     [System.Runtime.InteropServices.ComImport()]
     [System.Runtime.InteropServices.Guid("CDD576F5-EF42-4182-9474-4E9CD432D60E")]
-    [System.Runtime.InteropServices.TypeLibType(((short)(4160)))]
+    [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FDual | System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
     public interface IUser : ICollectionItem {
         /// <summary>
         /// Post and Delete return bool, and that result is the only failure signal this declaration
@@ -34,7 +34,7 @@ namespace UnityObjects {
     
     [System.Runtime.InteropServices.ComImport()]
     [System.Runtime.InteropServices.Guid("5C5ABF50-FFDF-4EEC-A006-D15CB0AFAFE9")]
-    [System.Runtime.InteropServices.TypeLibType(((short)(4160)))]
+    [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FDual | System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
     public interface IUserOptions {
         /// <summary>
         /// ReadUserOptions and UpdateUserOptions both take the same short uNr. To change a user's
@@ -51,7 +51,7 @@ namespace UnityObjects {
     
     [System.Runtime.InteropServices.ComImport()]
     [System.Runtime.InteropServices.Guid("B041414A-5D06-416D-AEF4-25C083A74F66")]
-    [System.Runtime.InteropServices.TypeLibType(((short)(4160)))]
+    [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FDual | System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
     public interface IUsers : ICollection {
         /// <summary>
         /// Delete(int index), Clear, and the DispId 0 get_Item follow the shared collection layout
@@ -89,7 +89,7 @@ namespace UnityObjects {
     
     [System.Runtime.InteropServices.ComImport()]
     [System.Runtime.InteropServices.Guid("A32AB9DF-8A65-4128-99BE-E9AE2F3EBB66")]
-    [System.Runtime.InteropServices.TypeLibType(((short)(4160)))]
+    [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FDual | System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
     public interface IWareHouse : ICollectionItem {
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(10)]
@@ -102,7 +102,7 @@ namespace UnityObjects {
     
     [System.Runtime.InteropServices.ComImport()]
     [System.Runtime.InteropServices.Guid("49BA2103-5177-4AEB-ADE3-62ADEE0B9117")]
-    [System.Runtime.InteropServices.TypeLibType(((short)(4160)))]
+    [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FDual | System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
     public interface IWareHouses : ICollection {
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(503)]
@@ -133,7 +133,7 @@ namespace UnityObjects {
     
     [System.Runtime.InteropServices.ComImport()]
     [System.Runtime.InteropServices.Guid("E2A9B02C-F8AF-4368-8FBA-B9244DCFC359")]
-    [System.Runtime.InteropServices.TypeLibType(((short)(4160)))]
+    [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FDual | System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
     public interface IWorkOrdLists {
         /// <summary>
         /// Add takes no arguments. Delete removes by index and returns nothing, so it gives no
@@ -154,8 +154,8 @@ namespace UnityObjects {
     /// </summary>
     [System.Runtime.InteropServices.ComImport()]
     [System.Runtime.InteropServices.Guid("2CEC70DC-2946-4BAB-8906-8C601391BEAB")]
-    [System.Runtime.InteropServices.ClassInterface(((short)(0)))]
-    [System.Runtime.InteropServices.TypeLibType(((short)(2)))]
+    [System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
+    [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
     public class LinesClass : ILines, Lines {
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(503)]
@@ -241,13 +241,13 @@ namespace UnityObjects {
     }
     
     /// <summary>
-    /// TypeLibType 18 differs from the value 2 used by the other coclasses here. The attribute
-    /// values come from the type library and must be kept as they are.
+    /// TypeLibType FCanCreate | FHidden differs from the FCanCreate used by the other coclasses
+    /// here. The attribute values come from the type library and must be kept as they are.
     /// </summary>
     [System.Runtime.InteropServices.ComImport()]
     [System.Runtime.InteropServices.Guid("89CCA981-208B-11D2-A4E4-008048EE323D")]
-    [System.Runtime.InteropServices.ClassInterface(((short)(0)))]
-    [System.Runtime.InteropServices.TypeLibType(((short)(18)))]
+    [System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
+    [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate | System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     public class MLibProxyClass : IMLibProxy, MLibProxy {
         /// <summary>
         /// ValueOf returns a VARIANT marshalled as object, so callers must unbox or convert the
@@ -306,8 +306,8 @@ namespace UnityObjects {
     
     [System.Runtime.InteropServices.ComImport()]
     [System.Runtime.InteropServices.Guid("C0EA3CB4-DC77-4ED4-93F0-92AE2CCF8243")]
-    [System.Runtime.InteropServices.ClassInterface(((short)(0)))]
-    [System.Runtime.InteropServices.TypeLibType(((short)(2)))]
+    [System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
+    [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
     public class ObjectsClass : IObjects, Objects {
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(503)]
@@ -344,8 +344,8 @@ namespace UnityObjects {
     
     [System.Runtime.InteropServices.ComImport()]
     [System.Runtime.InteropServices.Guid("9E583CAC-8FB5-4828-BA30-AD26345472B6")]
-    [System.Runtime.InteropServices.ClassInterface(((short)(0)))]
-    [System.Runtime.InteropServices.TypeLibType(((short)(2)))]
+    [System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
+    [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
     public class OrderClauseClass : IOrderClause, OrderClause {
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(503)]
@@ -372,8 +372,8 @@ namespace UnityObjects {
     
     [System.Runtime.InteropServices.ComImport()]
     [System.Runtime.InteropServices.Guid("5E3F272A-389B-43E8-9E85-38945F89B24A")]
-    [System.Runtime.InteropServices.ClassInterface(((short)(0)))]
-    [System.Runtime.InteropServices.TypeLibType(((short)(2)))]
+    [System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
+    [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
     public class PeriodClass : IPeriod, Period {
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(5)]
@@ -406,8 +406,8 @@ namespace UnityObjects {
     
     [System.Runtime.InteropServices.ComImport()]
     [System.Runtime.InteropServices.Guid("6C321BCA-6C16-4B2E-B88A-0D917EB91F29")]
-    [System.Runtime.InteropServices.ClassInterface(((short)(0)))]
-    [System.Runtime.InteropServices.TypeLibType(((short)(2)))]
+    [System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
+    [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
     public class PeriodsClass : IPeriods, Periods {
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(503)]
@@ -437,8 +437,8 @@ namespace UnityObjects {
     
     [System.Runtime.InteropServices.ComImport()]
     [System.Runtime.InteropServices.Guid("25C0BCA8-F96F-460A-B444-976061370BC0")]
-    [System.Runtime.InteropServices.ClassInterface(((short)(0)))]
-    [System.Runtime.InteropServices.TypeLibType(((short)(2)))]
+    [System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
+    [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
     public class PrdDispLinesClass : IPrdDispLines, PrdDispLines {
         /// <summary>
         /// Add and Delete use DispIds 3 and 4 here. The same applies to PrdItmClsLinesClass.
@@ -454,8 +454,8 @@ namespace UnityObjects {
     
     [System.Runtime.InteropServices.ComImport()]
     [System.Runtime.InteropServices.Guid("BFBC9BD6-CA8C-4185-BD7D-5EB19F41C4CD")]
-    [System.Runtime.InteropServices.ClassInterface(((short)(0)))]
-    [System.Runtime.InteropServices.TypeLibType(((short)(2)))]
+    [System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
+    [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
     public class PrdItmClsLinesClass : IPrdItmClsLines, PrdItmClsLines {
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(3)]
