@@ -58,7 +58,7 @@ Public Class LOBJECT
         If logocon.State = ConnectionState.Open Then logocon.Close()
 
         Try
-            logocon.ConnectionString = "Server=" & SQLSERVER & ";Database=" & DATABASE & ";User ID=" & USERID & ";Password=" & PASSWORD & ""
+            logocon.ConnectionString = "Server=" & SQLSERVER & ";Database=" & DATABASE & ";User ID=" & USERID & ";Password=" & PASSWORD
             If DATABASE = "" Then
                 ERRORTEX = ERRORTEX & vbCrLf & "Database Bulunamadı"
                 CONTR = 1
@@ -131,8 +131,8 @@ Public Class LOBJECT
             STLINEREFDATA.Columns.Add("UTREF")
             STLINEREFDATA.Columns.Add("STLINEREF")
             Dim KOMUT As New SqlCommand
-            Dim STOKFIS As String = My.Resources.stokfis215.ToString
-            Dim STOKDETAY As String = My.Resources.stokdetay215.ToString
+            Dim STOKFIS As String = My.Resources.stokfis215
+            Dim STOKDETAY As String = My.Resources.stokdetay215
             KOMUT.Connection = CON1
             Dim IOKOD As Integer = 3
             Dim IOKOD1 As Integer = 4
@@ -218,7 +218,6 @@ Public Class LOBJECT
             For I = 0 To STOKDETAYDATATABLO.Rows.Count - 1
                 STFICHECALISLINEREF = 0
                 STOKFISSATIRNO = STOKFISSATIRNO + 1
-                STOKFISDETAYI = ""
                 STOKFISDETAYI = STOKDETAY
                 STOKFISDETAYI = Replace(STOKFISDETAYI, "VERITABANI", DATABASE1, , , CompareMethod.Binary)
                 STOKFISDETAYI = Replace(STOKFISDETAYI, "FIRMADONEM", "LG_" & FIRMA1.ToString("000") & "_" & DONEM1.ToString("00"), , , CompareMethod.Binary)
@@ -290,8 +289,8 @@ SIL:
             STLINEREFDATA.Columns.Add("UTREF")
             STLINEREFDATA.Columns.Add("STLINEREF")
             Dim KOMUT As New SqlCommand
-            Dim STOKFIS As String = My.Resources.stokfis215.ToString
-            Dim STOKDETAY As String = My.Resources.stokdetay215.ToString
+            Dim STOKFIS As String = My.Resources.stokfis215
+            Dim STOKDETAY As String = My.Resources.stokdetay215
             KOMUT.Connection = CON1
             Dim IOKOD As Integer = 3
             Dim IOKOD1 As Integer = 4
@@ -372,7 +371,6 @@ SIL:
             For I = 0 To STOKDETAYDATATABLO.Rows.Count - 1
                 STFICHECALISLINEREF = ""
                 STOKFISSATIRNO = STOKFISSATIRNO + 1
-                STOKFISDETAYI = ""
                 STOKFISDETAYI = STOKDETAY
                 STOKFISDETAYI = Replace(STOKFISDETAYI, "VERITABANI", DATABASE1, , , CompareMethod.Binary)
                 STOKFISDETAYI = Replace(STOKFISDETAYI, "FIRMADONEM", "LG_" & FIRMA1.ToString("000") & "_" & DONEM1.ToString("00"), , , CompareMethod.Binary)
@@ -445,8 +443,8 @@ SIL:
             STLINEREFDATA.Columns.Add("UTREF")
             STLINEREFDATA.Columns.Add("STLINEREF")
             Dim KOMUT As New SqlCommand
-            Dim STOKFIS As String = My.Resources.stokfis215.ToString
-            Dim STOKDETAY As String = My.Resources.stokdetay215.ToString
+            Dim STOKFIS As String = My.Resources.stokfis215
+            Dim STOKDETAY As String = My.Resources.stokdetay215
             KOMUT.Connection = CON1
             Dim IOKOD As Integer = 1
             Dim IOKOD1 As Integer = 1
@@ -531,7 +529,6 @@ SIL:
             For I = 0 To STOKDETAYDATATABLO.Rows.Count - 1
                 STFICHECALISLINEREF = ""
                 STOKFISSATIRNO = STOKFISSATIRNO + 1
-                STOKFISDETAYI = ""
                 STOKFISDETAYI = STOKDETAY
                 STOKFISDETAYI = Replace(STOKFISDETAYI, "VERITABANI", DATABASE1, , , CompareMethod.Binary)
                 STOKFISDETAYI = Replace(STOKFISDETAYI, "FIRMADONEM", "LG_" & FIRMA1.ToString("000") & "_" & DONEM1.ToString("00"), , , CompareMethod.Binary)
@@ -610,7 +607,6 @@ SIL:
             Dim CONTR As Integer = 0
             ERRORTEX = ""
             Dim REF00 As New DataTable
-            REF00.Rows.Clear()
             REF00.Columns.Add("REF")
             Try
                 FISREF = Long.Parse(FISREF).ToString()
@@ -749,7 +745,7 @@ SIL:
             Dim VERIOKU00 As SqlDataReader
             KOMUT00.Connection = CON1
             Dim FIRMADONEM0 As String = "LG_" & FIRMA1.ToString("000") & "_" & DONEM1.ToString("00")
-            Dim history As String = sifrecoz(My.Resources.history.ToString)
+            Dim history As String = sifrecoz(My.Resources.history)
             Try
 
                 history = Replace(history, "VERITABANI", DATABASE1, , , CompareMethod.Binary)
@@ -787,8 +783,8 @@ SIL:
             End If
             Dim KOMUT As New SqlCommand
 
-            Dim MUHFIS As String = sifrecoz(My.Resources.muhfis215.ToString)
-            Dim MUHDETAY As String = sifrecoz(My.Resources.muhdetay215.ToString)
+            Dim MUHFIS As String = sifrecoz(My.Resources.muhfis215)
+            Dim MUHDETAY As String = sifrecoz(My.Resources.muhdetay215)
             KOMUT.Connection = CON1
 
             Dim MUHFISTIPI As String = "4"
@@ -939,10 +935,9 @@ SIL:
             Dim CONTR As Integer = 0
             ERRORTEX = ""
 
-            Dim muhdetaysil As String = sifrecoz(My.Resources.muhdetaysil.ToString)
+            Dim muhdetaysil As String = sifrecoz(My.Resources.muhdetaysil)
 
             Dim REF00 As New DataTable
-            REF00.Rows.Clear()
             REF00.Columns.Add("REF")
             Try
                 FISREF = Long.Parse(FISREF).ToString()
@@ -961,7 +956,6 @@ SIL:
 
                 Dim MUHREFLINE As String = ""
                 For II = 0 To REF00.Rows.Count - 1
-                    MUHREFLINE = ""
                     MUHREFLINE = muhdetaysil
                     MUHREFLINE = Replace(MUHREFLINE, "VERITABANI", DATABASE1, , , CompareMethod.Binary)
                     MUHREFLINE = Replace(MUHREFLINE, "FIRMADONEM", FIRMADONEM, , , CompareMethod.Binary)
@@ -1025,7 +1019,7 @@ SIL:
             Dim VERIOKU00 As SqlDataReader
             KOMUT00.Connection = CON1
             Dim FIRMADONEM0 As String = "LG_" & FIRMA1.ToString("000") & "_" & DONEM1.ToString("00")
-            Dim history As String = sifrecoz(My.Resources.history.ToString)
+            Dim history As String = sifrecoz(My.Resources.history)
             Try
 
                 history = Replace(history, "VERITABANI", DATABASE1, , , CompareMethod.Binary)
